@@ -1,0 +1,52 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Private WithEvents DefaultLookAndFeel1 As DevExpress.LookAndFeel.DefaultLookAndFeel
+    Friend WithEvents RibbonControl1 As DevExpress.XtraBars.Ribbon.RibbonControl
+    Friend WithEvents RibbonPage1 As DevExpress.XtraBars.Ribbon.RibbonPage
+    Friend WithEvents RibbonPageGroup1 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents RibbonStatusBar1 As DevExpress.XtraBars.Ribbon.RibbonStatusBar
+    Friend WithEvents RibbonPageGroup2 As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents btnExport2Excel As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents btnExport2HTML As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents btnExport2PDF As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents btnPrintPreview As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RepositoryItemMarqueeProgressBar1 As DevExpress.XtraEditors.Repository.RepositoryItemMarqueeProgressBar
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents PrintBarManager1 As DevExpress.XtraPrinting.Preview.PrintBarManager
+    Friend WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents ApplicationMenu1 As DevExpress.XtraBars.Ribbon.ApplicationMenu
+    Friend WithEvents mnuAbout As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents mnuExit As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarSubItem1 As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents PanelControl1 As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents SplitContainerControl1 As DevExpress.XtraEditors.SplitContainerControl
+    Friend WithEvents SplitContainerControl2 As DevExpress.XtraEditors.SplitContainerControl
+    Friend WithEvents NavBarControl1 As DevExpress.XtraNavBar.NavBarControl
+    Friend WithEvents NavBarGroup1 As DevExpress.XtraNavBar.NavBarGroup
+    Friend WithEvents navitmComputerO_DisabledAccounts As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents navitmComputerO_OperatingSystem As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents NavBarGroup2 As DevExpress.XtraNavBar.NavBarGroup
+    Friend WithEvents navitmUserO_LockedAccounts As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents navitmUserO_DisabledAccounts As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents navitmUserO_LogonScript As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents navitmUserO_LastLogonTime As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents navitmUserO_PasswordLastSet As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents navitmUserO_PasswordNotRequired As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents navitmUserO_NoPasswordExpiration As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents navitmUserO_PasswordExpirationTime As DevExpress.XtraNavBar.NavBarItem
+    Friend WithEvents TreeList_Explorer As DevExpress.XtraTreeList.TreeList
+    Friend WithEvents lblSelection As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents XtraTabControl1 As DevExpress.XtraTab.XtraTabControl
+    Friend WithEvents tabChart As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents tabReport As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents gcReports As DevExpress.XtraGrid.GridControl
+    Friend WithEvents gvReports As DevExpress.XtraGrid.Views.Grid.GridView
+    Friend WithEvents ccReports As DevExpress.XtraCharts.ChartControl
+    Friend WithEvents tabCalendar As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents SchedulerControl1 As DevExpress.XtraScheduler.SchedulerControl
+End Class
