@@ -381,6 +381,153 @@ Partial Public Class frmMain
 #End Region
 
 
+#Region "Report Computers: Disabled Accounts"
+
+    'Backgroundworker ReportComputersDisabledWorker
+    Private Sub ReportComputersDisabledWorker_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles ReportComputersDisabledWorker.DoWork
+        Try
+            Dim g_int_value As Integer = 0
+
+            Dim directorySearcher As New DirectorySearcher()
+            If strLastSelectedOU <> "" Then
+                directorySearcher.SearchRoot = New DirectoryEntry(strLastSelectedOU)
+            Else
+                directorySearcher.SearchRoot = New DirectoryEntry("")
+            End If
+            directorySearcher.PageSize = "1000"
+            directorySearcher.Filter = "(&(objectclass=computer))"
+            directorySearcher.SearchScope = SearchScope.Subtree
+
+            Dim SearchResultColl As SearchResultCollection = directorySearcher.FindAll
+            Dim alACC As New ArrayList
+            For Each sr As SearchResult In SearchResultColl
+                ' Only computers whose disable bit is set are listed.
+                If IsAccountActive(sr.Properties("useraccountcontrol")(0)) = False Then
+                    Dim name As String = ""
+                    Dim description As String = ""
+                    Dim rootOU As String = ""
+                    Dim distinguishedname As String = ""
+
+                    If sr.Properties.Contains("name") Then name = sr.Properties("name")(0)
+                    If sr.Properties.Contains("description") Then description = sr.Properties("description")(0)
+                    If sr.Properties.Contains("distinguishedname") Then
+                        distinguishedname = sr.Properties("distinguishedname")(0)
+                        rootOU = GetRootOU(distinguishedname)
+                    End If
+
+                    alACC.Add(New Report_Computers(name, description, rootOU, distinguishedname))
+                    ReportComputersDisabledWorker.ReportProgress(g_int_value, alACC)
+                End If
+            Next
+        Catch myexception As Exception
+            MsgBox(myexception.Message)
+        End Try
+    End Sub
+
+    Private Sub ReportComputersDisabledWorker_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles ReportComputersDisabledWorker.ProgressChanged
+        gcReports.DataSource = e.UserState
+        gcReports.RefreshDataSource()
+        gvReports.Columns("Name").SummaryItem.FieldName = "Name"
+        gvReports.Columns("Name").SummaryItem.SummaryType = DevExpress.Data.SummaryItemType.Count
+    End Sub
+
+    Private Sub ReportComputersDisabledWorker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles ReportComputersDisabledWorker.RunWorkerCompleted
+        For Each gc_column As Object In gvReports.Columns
+            gc_column.OptionsFilter.AutoFilterCondition = DevExpress.XtraGrid.Columns.AutoFilterCondition.Contains
+        Next
+
+        SplashScreenManager.CloseForm()
+        NavBarControl1.Enabled = True
+        gcReports.Enabled = True
+        If gvReports.Columns.Count <= 0 Then
+            MsgBox("No disabled computers found.", MsgBoxStyle.Information, Title:="Disabled Computers Report")
+        End If
+    End Sub
+
+#End Region
+
+
+#Region "Report Computers: Bitlocker Recovery Keys"
+
+    'Backgroundworker ReportComputersBitlockerWorker
+    Private Sub ReportComputersBitlockerWorker_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles ReportComputersBitlockerWorker.DoWork
+        Try
+            Dim g_int_value As Integer = 0
+
+            Dim directorySearcher As New DirectorySearcher()
+            If strLastSelectedOU <> "" Then
+                directorySearcher.SearchRoot = New DirectoryEntry(strLastSelectedOU)
+            Else
+                directorySearcher.SearchRoot = New DirectoryEntry("")
+            End If
+            directorySearcher.PageSize = "1000"
+            directorySearcher.Filter = "(&(objectclass=computer))"
+            directorySearcher.SearchScope = SearchScope.Subtree
+
+            Dim SearchResultColl As SearchResultCollection = directorySearcher.FindAll
+            Dim alACC As New ArrayList
+            For Each sr As SearchResult In SearchResultColl
+                Dim name As String = ""
+                Dim description As String = ""
+
+                If sr.Properties.Contains("name") Then name = sr.Properties("name")(0)
+                If sr.Properties.Contains("description") Then description = sr.Properties("description")(0)
+
+                ' The recovery passwords are stored in msFVE-RecoveryInformation objects directly
+                ' below the computer object.
+                Dim keySearcher As New DirectorySearcher(sr.GetDirectoryEntry())
+                keySearcher.PageSize = "1000"
+                keySearcher.Filter = "(&(objectclass=msFVE-RecoveryInformation))"
+                keySearcher.SearchScope = SearchScope.OneLevel
+
+                For Each kr As SearchResult In keySearcher.FindAll
+                    Dim info As New BitlockerInfo
+                    Dim dateCreated As String = ""
+                    Dim dateChanged As String = ""
+
+                    If kr.Properties.Contains("msFVE-RecoveryPassword") Then info.RecoveryPassword = kr.Properties("msFVE-RecoveryPassword")(0)
+                    If kr.Properties.Contains("whenCreated") Then
+                        dateCreated = kr.Properties("whenCreated")(0)
+                        info.WhenCreated = CDate(dateCreated)
+                    End If
+                    If kr.Properties.Contains("whenChanged") Then
+                        dateChanged = kr.Properties("whenChanged")(0)
+                        info.WhenChanged = CDate(dateChanged)
+                    End If
+                    If kr.Properties.Contains("distinguishedname") Then info.DistinguishedName = kr.Properties("distinguishedname")(0)
+
+                    alACC.Add(New Record_Computers_Bitlocker(name, description, info.RecoveryPassword, dateCreated, dateChanged, info.DistinguishedName))
+                    ReportComputersBitlockerWorker.ReportProgress(g_int_value, alACC)
+                Next
+            Next
+        Catch myexception As Exception
+            MsgBox(myexception.Message)
+        End Try
+    End Sub
+
+    Private Sub ReportComputersBitlockerWorker_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles ReportComputersBitlockerWorker.ProgressChanged
+        gcReports.DataSource = e.UserState
+        gcReports.RefreshDataSource()
+        gvReports.Columns("Name").SummaryItem.FieldName = "Name"
+        gvReports.Columns("Name").SummaryItem.SummaryType = DevExpress.Data.SummaryItemType.Count
+    End Sub
+
+    Private Sub ReportComputersBitlockerWorker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles ReportComputersBitlockerWorker.RunWorkerCompleted
+        For Each gc_column As Object In gvReports.Columns
+            gc_column.OptionsFilter.AutoFilterCondition = DevExpress.XtraGrid.Columns.AutoFilterCondition.Contains
+        Next
+
+        SplashScreenManager.CloseForm()
+        NavBarControl1.Enabled = True
+        gcReports.Enabled = True
+        If gvReports.Columns.Count <= 0 Then
+            MsgBox("No Bitlocker recovery keys found.", MsgBoxStyle.Information, Title:="Bitlocker Recovery Keys Report")
+        End If
+    End Sub
+
+#End Region
+
+
 #Region "Report Locked Users"
 
     'Backgroundworker ReportUsersLockedWorker

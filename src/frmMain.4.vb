@@ -252,9 +252,9 @@ Partial Public Class frmMain
                     bf = DateTime.FromFileTime(allUsersSearchResult.Properties("badpasswordtime")(0))
                 End If
 
-                If allUsersSearchResult.Properties.Contains("badpasswordcount") Then
+                If allUsersSearchResult.Properties.Contains("badPwdCount") Then
                     ' badPasswordcount stays 0 when the attribute is absent.
-                    badPasswordcount = allUsersSearchResult.Properties("badpasswordcount")(0)
+                    badPasswordcount = allUsersSearchResult.Properties("badPwdCount")(0)
                 End If
 
                 If allUsersSearchResult.Properties.Contains("distinguishedname") Then

@@ -103,7 +103,7 @@ Partial Public Class frmMain
                     ' age, e.g. set on 1 March with a 42-day maximum gives 12 April. Accounts
                     ' without pwdLastSet keep DateTime's default of 1 January 0001, and that date
                     ' also reaches the calendar.
-                    strPwdLastSet = DateAdd("d", strMaxPasswordAge, DateTime.FromFileTime(xRes.Properties("pwdLastSet")(0)))
+                    strPwdLastSet = DateAdd("d", CDbl(strMaxPasswordAge), DateTime.FromFileTime(xRes.Properties("pwdLastSet")(0)))
                 End If
                 If xRes.Properties.Contains("distinguishedname") Then
                     strDN = xRes.Properties("distinguishedname")(0)
@@ -405,7 +405,7 @@ Partial Public Class frmMain
             ' (!member=*) matches groups with no member values. Users who belong to a group only
             ' as their primary group are not listed in member, so such a group is reported as
             ' empty.
-            objSearch.Filter = "(&(objectClass=group)(!member=*))"
+            objSearch.Filter = "(&(objectClass=group)(!(member=*)))"
             objSearch.SearchScope = SearchScope.Subtree
             'Execute the directory search
             GlobalGroupsCollection = objSearch.FindAll
@@ -473,6 +473,91 @@ Partial Public Class frmMain
         gcReports.Enabled = True
         If gvReports.Columns.Count <= 0 Then
             MsgBox("No groups found.", MsgBoxStyle.Information, "Empty Groups Report")
+        End If
+    End Sub
+#End Region
+
+#Region "Custom Filter Report"
+    ''' <summary>
+    ''' Lists the objects matching the LDAP filter typed into frmCustomFilter (strCustomFilter).
+    ''' </summary>
+    Private Sub ReportCustomFilterWorker_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles ReportCustomFilterWorker.DoWork
+        Dim ProgressState As Integer = 0
+        Dim GlobalObjectsCollection As SearchResultCollection
+        Dim myalData As ArrayList
+        Dim xRes As SearchResult
+        Dim objSearch As DirectorySearcher
+        Try
+            'Configure the directory search with the custom filter
+            objSearch = New DirectorySearcher
+            If strLastSelectedOU <> "" Then
+                objSearch.SearchRoot = New DirectoryEntry(strLastSelectedOU)
+            Else
+                objSearch.SearchRoot = New DirectoryEntry("")
+            End If
+            objSearch.PageSize = "1000"
+            objSearch.Filter = strCustomFilter
+            objSearch.SearchScope = SearchScope.Subtree
+            'Execute the directory search
+            GlobalObjectsCollection = objSearch.FindAll
+            myalData = New ArrayList
+            For Each xRes In GlobalObjectsCollection
+                Dim strName As String = ""
+                Dim strDisplayName As String = ""
+                Dim strDescription As String = ""
+                Dim dateCreated As Date
+                Dim dateChanged As Date
+                Dim strDN As String = ""
+                Dim strOUPartitionName As String = ""
+
+                If xRes.Properties.Contains("name") Then
+                    strName = xRes.Properties("name")(0)
+                End If
+                If xRes.Properties.Contains("displayname") Then
+                    strDisplayName = xRes.Properties("displayname")(0)
+                End If
+                If xRes.Properties.Contains("description") Then
+                    strDescription = xRes.Properties("description")(0)
+                End If
+                If xRes.Properties.Contains("whencreated") Then
+                    dateCreated = xRes.Properties("whencreated")(0)
+                End If
+                If xRes.Properties.Contains("whenchanged") Then
+                    dateChanged = xRes.Properties("whenchanged")(0)
+                End If
+                If xRes.Properties.Contains("distinguishedname") Then
+                    strDN = xRes.Properties("distinguishedname")(0)
+                    strOUPartitionName = GetRootOU(strDN)
+                End If
+
+                myalData.Add(New Report_Custom_Filter(strName, strDisplayName, strDescription, dateCreated, dateChanged, strOUPartitionName, strDN))
+                ReportCustomFilterWorker.ReportProgress(ProgressState, myalData)
+            Next
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+
+    Private Sub ReportCustomFilterWorker_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles ReportCustomFilterWorker.ProgressChanged
+        gcReports.DataSource = e.UserState
+        gcReports.RefreshDataSource()
+
+        gvReports.Columns("Name").SummaryItem.FieldName = "Name"
+        gvReports.Columns("Name").SummaryItem.SummaryType = DevExpress.Data.SummaryItemType.Count
+    End Sub
+
+    Private Sub ReportCustomFilterWorker_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles ReportCustomFilterWorker.RunWorkerCompleted
+        'Applying Static Filter under every column 
+        For Each col In gvReports.Columns
+            col.OptionsFilter.AutoFilterCondition = DevExpress.XtraGrid.Columns.AutoFilterCondition.Contains
+        Next
+        'Close the wait form
+        DevExpress.XtraSplashScreen.SplashScreenManager.CloseForm()
+        'Enable everything
+        NavBarControl1.Enabled = True
+        gcReports.Enabled = True
+        If gvReports.Columns.Count <= 0 Then
+            MsgBox("No objects found.", MsgBoxStyle.Information, "Custom Filter Report")
         End If
     End Sub
 #End Region

@@ -168,10 +168,9 @@ Partial Public Class frmMain
         ' The filter matches the .xls format that ExportToXls writes.
         SaveFileDialog1.Filter = "Excel Document|*.xls"
         SaveFileDialog1.Title = "Save a XLS File"
-        SaveFileDialog1.ShowDialog()
 
         ' If the file name is not an empty string open it for saving.
-        If SaveFileDialog1.FileName <> "" Then
+        If SaveFileDialog1.ShowDialog() = DialogResult.OK AndAlso SaveFileDialog1.FileName <> "" Then
 
 
             Dim strResultsFileName As String = SaveFileDialog1.FileName
@@ -530,7 +529,7 @@ Partial Public Class frmMain
     ''' is handled once, so the backslashes added here are never escaped again. Other characters,
     ''' including non-ASCII ones, pass through unchanged, and an empty string returns empty.
     ''' </summary>
-    Private Function EscapeLdapFilterValue(ByVal value As String) As String
+    Friend Shared Function EscapeLdapFilterValue(ByVal value As String) As String
         Dim sb As New StringBuilder
         For Each ch As Char In value
             Select Case ch

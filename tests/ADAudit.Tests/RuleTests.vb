@@ -1,0 +1,48 @@
+Imports System.Reflection
+
+''' <summary>The rules the reports rest on.</summary>
+Public Class RuleTests
+    <Theory>
+    <InlineData(512, True, False, False)>
+    <InlineData(514, False, False, False)>
+    <InlineData(544, True, True, False)>
+    <InlineData(66048, True, False, True)>
+    <InlineData(4098, False, False, False)>
+    Public Sub UserAccountControlFlags(ByVal flags As Integer, ByVal active As Boolean, ByVal notRequired As Boolean, ByVal neverExpires As Boolean)
+        Assert.Equal(active, IsAccountActive(flags))
+        Assert.Equal(notRequired, IsPasswordNotRequired(flags))
+        Assert.Equal(neverExpires, IsNoPasswordExpiration(flags))
+    End Sub
+
+    <Theory>
+    <InlineData("CN=PC1,OU=Laptops,OU=Sales,DC=corp,DC=local", "Sales")>
+    <InlineData("cn=jsmith,ou=IT,dc=corp,dc=example", "IT")>
+    <InlineData("CN=Administrator,CN=Users,DC=corp,DC=local", "")>
+    <InlineData("", "")>
+    Public Sub GetRootOUGivesTheOuNearestTheDomain(ByVal dn As String, ByVal expected As String)
+        Assert.Equal(expected, GetRootOU(dn))
+    End Sub
+
+    <Theory>
+    <InlineData("LDAP://CN=Domain Users,CN=Users,DC=corp,DC=local", "Domain Users")>
+    <InlineData("LDAP://CN=Smith\, John,OU=Staff,DC=corp,DC=local", "Smith, John")>
+    <InlineData("LDAP://CN=R\&D \+ Ops,OU=Staff,DC=corp", "R\&D + Ops")>
+    <InlineData("LDAP://CN=NoComma", "")>
+    Public Sub GetGroupNameFromPathUnescapesTheFirstRdn(ByVal path As String, ByVal expected As String)
+        Assert.Equal(expected, GetGroupNameFromPath(path))
+    End Sub
+
+    <Fact>
+    Public Sub LdapEscapingNeutralisesFilterCharacters()
+        Dim escapeLdapValue = GetType(frmMain).GetMethod("EscapeLdapValue", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim form = DirectCast(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmMain)), frmMain)
+        For Each escape As Func(Of String, String) In {Function(v) frmMain.EscapeLdapFilterValue(v), Function(v) CStr(escapeLdapValue.Invoke(form, New Object() {v}))}
+            Assert.Equal("a\2a\28b\29\5c", escape("a*(b)\"))
+            Assert.Equal("Smith \28Temp\29", escape("Smith (Temp)"))
+            Assert.Equal("x\00y", escape("x" & ChrW(0) & "y"))
+            Assert.Equal("Jörg", escape("Jörg"))
+            Assert.Equal("", escape(""))
+        Next
+        Assert.Equal("", escapeLdapValue.Invoke(form, New Object() {Nothing}))
+    End Sub
+End Class
