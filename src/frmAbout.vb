@@ -4,11 +4,13 @@
 ''' </summary>
 Public Class frmAbout
     Private Sub frmAbout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.Text = "About " & My.Application.Info.Title
-        lblProductName.Text = My.Application.Info.ProductName
-        lblVersion.Text = "Version " & My.Application.Info.Version.ToString
-        lblCompanyName.Text = My.Application.Info.CompanyName
-        lblCopyright.Text = My.Application.Info.Copyright
+        ' The program's own assembly, whichever process hosts it.
+        Dim info As New ApplicationServices.AssemblyInfo(Me.GetType().Assembly)
+        Me.Text = "About " & info.Title
+        lblProductName.Text = info.ProductName
+        lblVersion.Text = "Version " & info.Version.ToString
+        lblCompanyName.Text = info.CompanyName
+        lblCopyright.Text = info.Copyright
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click

@@ -133,7 +133,9 @@ Public Class CommandTests
                                                  collect(dialog.TileControl1)
                                                  dialog.Close()
                                              End Sub)
-                   Click(form, form.btnOverview)
+                   ' The designer hides btnOverview's ribbon group, so no button shows it: raise its ItemClick.
+                   Dim itemClick = GetType(DevExpress.XtraBars.BarItem).GetField("ItemClickEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                   DirectCast(itemClick.GetValue(form.btnOverview), [Delegate]).DynamicInvoke(form.btnOverview, New DevExpress.XtraBars.ItemClickEventArgs(form.btnOverview, Nothing))
                    Assert.Contains("Locked Accounts", texts)
                    Assert.Contains("Disabled Computers", texts)
                End Sub)

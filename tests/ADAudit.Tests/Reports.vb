@@ -31,7 +31,7 @@ Friend Module Reports
 
     ''' <summary>The Name column's rows, sorted, after checking that the footer counts them.</summary>
     Public Function Names(ByVal form As frmMain) As String()
-        Dim result As String() = Cells(form, "Name").OrderBy(Function(n) n).ToArray()
+        Dim result As String() = Cells(form, "Name").OrderBy(Function(n) n, StringComparer.Ordinal).ToArray()
         Assert.Equal(result.Length, CInt(form.gvReports.Columns("Name").SummaryItem.SummaryValue))
         Return result
     End Function
