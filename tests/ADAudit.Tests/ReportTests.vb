@@ -30,6 +30,9 @@ Public Class ReportTests
                    Assert.Equal("logon.bat", Cell(form, "jsmith", "LoginScript"))
                    Assert.Equal("", Cell(form, "mjones", "LoginScript"))
                    Assert.Equal("Smith", Cell(form, "jsmith", "Lastname"))
+                   ' The completion sets every column's auto-filter to Contains: "ones" matches mid-word.
+                   form.gcReports.Controls.Find("AutoFilter_Name", True).Single().Text = "ones"
+                   Assert.Equal({"mjones"}, Names(form))
                End Sub)
     End Sub
 
