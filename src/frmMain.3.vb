@@ -62,9 +62,10 @@ Partial Public Class frmMain
                 ' Status, IP and RTT start empty and are filled in by PingResult once that row's
                 ' ping completes.
                 alACC.Add(New Report_Computers_Ping(name, "", "", "", description, OS, OSVersion, dateCreated, dateChanged, rootOU, distinguishedname))
-                ' The same growing list goes out on every row, so each rebind shows every computer
-                ' found so far. The progress value stays 0 and is not used.
-                ReportComputersPingWorker.ReportProgress(g_int_value, alACC)
+                ' A copy of the growing list goes out on every row, so each rebind shows every
+                ' computer found so far while the worker adds only to its own list. The progress
+                ' value stays 0 and is not used.
+                ReportComputersPingWorker.ReportProgress(g_int_value, alACC.Clone())
             Next
         Catch myexception As Exception
             MsgBox(myexception.Message)
@@ -104,7 +105,7 @@ Partial Public Class frmMain
 
     Private Sub Ping_Threadpool()
         Dim intValue As Integer = gvReports.RowCount
-        For iX As Integer = 0 To intValue
+        For iX As Integer = 0 To intValue - 1
             ' A new object per row, so each queued callback keeps its own index and host instead
             ' of sharing loop variables.
             Dim tmpObj As New classPing
@@ -223,7 +224,7 @@ Partial Public Class frmMain
                 End If
 
                 alACC.Add(New Report_Computers_OS(name, description, OS, OSVersion, CDate(dateCreated), CDate(dateChanged), rootOU, distinguishedname))
-                ReportComputersOUWorker.ReportProgress(g_int_value, alACC)
+                ReportComputersOUWorker.ReportProgress(g_int_value, alACC.Clone())
             Next
 
         Catch myexception As Exception
@@ -243,6 +244,9 @@ Partial Public Class frmMain
             gc_column.OptionsFilter.AutoFilterCondition = DevExpress.XtraGrid.Columns.AutoFilterCondition.Contains
         Next
         If gvReports.Columns.Count <= 0 Then
+            SplashScreenManager.CloseForm()
+            NavBarControl1.Enabled = True
+            gcReports.Enabled = True
             MsgBox("No computers found.", MsgBoxStyle.Information, Title:="Operating System Report")
             Exit Sub
         End If
@@ -332,7 +336,7 @@ Partial Public Class frmMain
                 End If
 
                 alACC.Add(New Report_Computers_Created(name, description, OS, OSVersion, dateCreated, dateChanged, rootOU, distinguishedname))
-                ReportComputersCreatedWorker.ReportProgress(g_int_value, alACC)
+                ReportComputersCreatedWorker.ReportProgress(g_int_value, alACC.Clone())
             Next
         Catch myexception As Exception
             MsgBox(myexception.Message)
@@ -416,7 +420,7 @@ Partial Public Class frmMain
                     End If
 
                     alACC.Add(New Report_Computers(name, description, rootOU, distinguishedname))
-                    ReportComputersDisabledWorker.ReportProgress(g_int_value, alACC)
+                    ReportComputersDisabledWorker.ReportProgress(g_int_value, alACC.Clone())
                 End If
             Next
         Catch myexception As Exception
@@ -497,7 +501,7 @@ Partial Public Class frmMain
                     If kr.Properties.Contains("distinguishedname") Then info.DistinguishedName = kr.Properties("distinguishedname")(0)
 
                     alACC.Add(New Record_Computers_Bitlocker(name, description, info.RecoveryPassword, dateCreated, dateChanged, info.DistinguishedName))
-                    ReportComputersBitlockerWorker.ReportProgress(g_int_value, alACC)
+                    ReportComputersBitlockerWorker.ReportProgress(g_int_value, alACC.Clone())
                 Next
             Next
         Catch myexception As Exception
@@ -573,7 +577,7 @@ Partial Public Class frmMain
                 ' The grid gets the whole list again after every user found, the same as in the
                 ' computer reports.
                 alACC.Add(New Report_Users(name, fname, mname, lname, description, rootOU, distinguishedname))
-                ReportUsersLockedWorker.ReportProgress(g_int_value, alACC)
+                ReportUsersLockedWorker.ReportProgress(g_int_value, alACC.Clone())
             Next
         Catch myexception As Exception
             MsgBox(myexception.Message)

@@ -45,8 +45,8 @@ Partial Public Class frmMain
     ''' closes the splash.
     ''' </summary>
     Private Sub ReportUsersLoginScriptWorker_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles ReportUsersLoginScriptWorker.DoWork
-        ' cnt is never changed, so every progress report carries 0 percent. The growing list in
-        ' UserState is what the UI actually uses.
+        ' cnt is never changed, so every progress report carries 0 percent. A copy of the growing
+        ' list in UserState is what the UI actually uses.
         Dim cnt As Integer = 0
         Try
             Dim allUsersSearcher As New DirectorySearcher
@@ -122,12 +122,12 @@ Partial Public Class frmMain
                     userLevel = GetRootOU(dn)
                 End If
 
-                ' The same list is added to and passed on every report, so each progress event
-                ' rebinds the full set found so far.
+                ' A copy of the list is passed on every report, so each progress event rebinds
+                ' the full set found so far while the worker adds only to its own list.
                 reports.Add(New Report_Users_Logon(name, firstName, mi, lastname, description, loginscript, userLevel, dn))
                 ' ReportProgress throws unless WorkerReportsProgress is true. Here that would land
                 ' in the Catch and end the loop after the first user.
-                ReportUsersLoginScriptWorker.ReportProgress(cnt, reports)
+                ReportUsersLoginScriptWorker.ReportProgress(cnt, reports.Clone())
             Next allUsersSearchResult
 
             'done searching all users
@@ -240,12 +240,14 @@ Partial Public Class frmMain
                     passwordsetLastSet = DateTime.FromFileTime(allUsersSearchResult.Properties("pwdLastSet")(0))
                 End If
 
-                'determine days since
-                Dim tss As TimeSpan = Now.Subtract(CDate(passwordsetLastSet))
+                'determine days since; without a readable last-set time the age stays 0
+                If passwordsetLastSet <> "" Then
+                    Dim tss As TimeSpan = Now.Subtract(CDate(passwordsetLastSet))
 
-                ' Days counts whole days and truncates the rest, so 2 days 23 hours gives 2.
-                daysSinceLastSet = tss.Days
-                daysSinceLastSetI = daysSinceLastSet
+                    ' Days counts whole days and truncates the rest, so 2 days 23 hours gives 2.
+                    daysSinceLastSet = tss.Days
+                    daysSinceLastSetI = daysSinceLastSet
+                End If
 
                 If allUsersSearchResult.Properties.Contains("badpasswordtime") Then
                     ' bf keeps DateTime's minimum value when the attribute is absent.
@@ -264,7 +266,7 @@ Partial Public Class frmMain
 
                 ' The last-set time is passed as text and the age as whole days.
                 reports.Add(New Report_Users_PasswordLastSet(name, firstName, mi, lastname, description, passwordsetLastSet, daysSinceLastSetI, bf, badPasswordcount, userLevel, dn))
-                ReportUsersPasswordLastSetWorker.ReportProgress(cnt, reports)
+                ReportUsersPasswordLastSetWorker.ReportProgress(cnt, reports.Clone())
             Next allUsersSearchResult
 
             'done searching all users
@@ -370,7 +372,7 @@ Partial Public Class frmMain
                     reports.Add(New Report_Users(name, firstName, mi, lastname, description, userLevel, dn))
                     ' Progress is reported only when a user is added. A search with no matches
                     ' therefore never binds the grid, and the grid is left without columns.
-                    ReportUsersDisabledWorker.ReportProgress(cnt, reports)
+                    ReportUsersDisabledWorker.ReportProgress(cnt, reports.Clone())
                 End If
 
             Next allUsersSearchResult
@@ -483,7 +485,7 @@ Partial Public Class frmMain
                     reports.Add(New Report_Users(name, firstName, mi, lastname, description, userLevel, dn))
                     ' As in the disabled report, progress fires only for included users, so no
                     ' match leaves the grid without columns.
-                    ReportUsersPasswordNotRequiredWorker.ReportProgress(cnt, reports)
+                    ReportUsersPasswordNotRequiredWorker.ReportProgress(cnt, reports.Clone())
                 End If
 
             Next allUsersSearchResult
@@ -592,7 +594,7 @@ Partial Public Class frmMain
 
                     reports.Add(New Report_Users(name, firstName, mi, lastname, description, userLevel, dn))
                     ' Progress fires only for included users, as in the other filtered reports.
-                    ReportUsersNoPasswordExpirationWorker.ReportProgress(cnt, reports)
+                    ReportUsersNoPasswordExpirationWorker.ReportProgress(cnt, reports.Clone())
                 End If
             Next allUsersSearchResult
 

@@ -102,8 +102,9 @@ Partial Public Class frmMain
                     ' Expiry date is the last password change plus the domain's maximum password
                     ' age, e.g. set on 1 March with a 42-day maximum gives 12 April. Accounts
                     ' without pwdLastSet keep DateTime's default of 1 January 0001, and that date
-                    ' also reaches the calendar.
-                    strPwdLastSet = DateAdd("d", CDbl(strMaxPasswordAge), DateTime.FromFileTime(xRes.Properties("pwdLastSet")(0)))
+                    ' also reaches the calendar. With no maximum age (TimeSpan.MaxValue) the sum would
+                    ' pass the last date, so the password never expires: DateTime.MaxValue.
+                    strPwdLastSet = If(CDbl(strMaxPasswordAge) >= TimeSpan.MaxValue.TotalDays, DateTime.MaxValue, DateAdd("d", CDbl(strMaxPasswordAge), DateTime.FromFileTime(xRes.Properties("pwdLastSet")(0))))
                 End If
                 If xRes.Properties.Contains("distinguishedname") Then
                     strDN = xRes.Properties("distinguishedname")(0)
@@ -113,7 +114,7 @@ Partial Public Class frmMain
                 ' Accounts whose password never expires still get a row, but no calendar entry.
                 ' userAccountControl is read without a Contains check, so an entry lacking it
                 ' throws and the Catch ends the loop.
-                If IsNoPasswordExpiration(CInt(xRes.Properties("userAccountControl")(0))) = False Then
+                If IsNoPasswordExpiration(CInt(xRes.Properties("userAccountControl")(0))) = False AndAlso strPwdLastSet <> DateTime.MaxValue Then
                     ' Keyed by name: when two users share a name, only the first one reaches the
                     ' calendar.
                     If PwdExpirationDictionary.ContainsKey(xRes.Properties("name")(0)) = False Then
@@ -121,9 +122,9 @@ Partial Public Class frmMain
                     End If
                 End If
                 myalData.Add(New Report_Users_PasswordExpirationTime(strName, strGivenName, strMiddleInitial, strLastName, strDescription, strPwdLastSet, strOUPartitionName, strDN))
-                ' ProgressState is always 0; the payload is the list itself. The same growing list
-                ' is sent after every row, so the grid rebinds once per user.
-                ReportUsersPasswordExpirationTimeWorker.ReportProgress(ProgressState, myalData)
+                ' ProgressState is always 0; the payload is a copy of the list, sent after every
+                ' row, so the grid rebinds once per user and never reads the list being added to.
+                ReportUsersPasswordExpirationTimeWorker.ReportProgress(ProgressState, myalData.Clone())
             Next
         Catch ex As Exception
             ' Rows reported before an error stay in the grid, and RunWorkerCompleted still runs
@@ -133,8 +134,8 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub ReportUsersPasswordExpirationTimeWorker_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles ReportUsersPasswordExpirationTimeWorker.ProgressChanged
-        ' The same ArrayList instance arrives each time and ArrayList raises no change
-        ' notifications, so RefreshDataSource is what makes the new rows appear.
+        ' A new copy of the list arrives each time, holding every row found so far; ArrayList
+        ' raises no change notifications, so the grid shows it by rebinding.
         gcReports.DataSource = e.UserState
         gcReports.RefreshDataSource()
 
@@ -236,7 +237,7 @@ Partial Public Class frmMain
                 End If
 
                 myalData.Add(New Report_Users_LastLogon(strName, strGivenName, strMiddleInitial, strLastName, strDescription, strLastLogon, strOUPartitionName, strDN))
-                ReportUsersLastLogonWorker.ReportProgress(ProgressState, myalData)
+                ReportUsersLastLogonWorker.ReportProgress(ProgressState, myalData.Clone())
             Next
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -326,14 +327,13 @@ Partial Public Class frmMain
                     strOUPartitionName = GetRootOU(strDN)
                 End If
 
-                ' A second search from the domain root finds the object by name alone, one query
-                ' per user. A name is unique only within its container, so FindOne may return a
-                ' different object that shares the name.
+                ' A second search from the domain root finds the object by its distinguished name,
+                ' one query per user, so an object elsewhere that shares the name is not returned.
                 x_DirectoryEntry_PrimaryGroup = New DirectoryEntry("")
                 x_DirectorySearch_PrimaryGroup = New DirectorySearcher(x_DirectoryEntry_PrimaryGroup)
-                ' The name is escaped because parentheses or an asterisk would otherwise change
+                ' The value is escaped because parentheses or an asterisk would otherwise change
                 ' the filter; "Smith (Temp)" is searched as "Smith \28Temp\29".
-                x_DirectorySearch_PrimaryGroup.Filter = "(Name=" + EscapeLdapValue(strName) + ")"
+                x_DirectorySearch_PrimaryGroup.Filter = "(distinguishedName=" + EscapeLdapValue(strDN) + ")"
                 x_DirectorySearch_PrimaryGroup.CacheResults = False
                 ' FindOne returns Nothing when nothing matches; the next line then throws and the
                 ' Catch ends the whole report.
@@ -344,7 +344,7 @@ Partial Public Class frmMain
                 strUserPrimaryGroupName = GetPrimaryGroupName(x_DirectorySearch_PrimaryGroup, x_SearchResult_PrimaryGroup)
                 myalData.Add(New Report_Users_PrimaryGroup(strName, strGivenName, strMiddleInitial, strLastName, strDescription, strUserPrimaryGroupName, strOUPartitionName, strDN))
 
-                ReportUsersPrimaryGroupWorker.ReportProgress(ProgressState, myalData)
+                ReportUsersPrimaryGroupWorker.ReportProgress(ProgressState, myalData.Clone())
             Next
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -352,7 +352,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Function EscapeLdapValue(ByVal value As String) As String
-        ' Nothing yields an empty value, so the filter becomes "(Name=)".
+        ' Nothing yields an empty value, so the filter becomes "(distinguishedName=)".
         If value Is Nothing Then Return ""
         ' Backslash is escaped first so the backslashes added by the later replacements are not
         ' escaped again; "a*" becomes "a\2a", whereas escaping backslash last would give "a\5c2a".
@@ -446,7 +446,7 @@ Partial Public Class frmMain
                 ' Group rows reuse the Report_Users_Logon shape with the user-only fields left
                 ' blank.
                 myalData.Add(New Report_Users_Logon(strName, "", "", "", strDescription, "", strOUPartitionName, strDN))
-                ReportGroupsEmptyGroupsWorker.ReportProgress(ProgressState, myalData)
+                ReportGroupsEmptyGroupsWorker.ReportProgress(ProgressState, myalData.Clone())
             Next
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -531,7 +531,7 @@ Partial Public Class frmMain
                 End If
 
                 myalData.Add(New Report_Custom_Filter(strName, strDisplayName, strDescription, dateCreated, dateChanged, strOUPartitionName, strDN))
-                ReportCustomFilterWorker.ReportProgress(ProgressState, myalData)
+                ReportCustomFilterWorker.ReportProgress(ProgressState, myalData.Clone())
             Next
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -91,8 +91,9 @@ Partial Public Class frmMain
 
 
         Catch ex As Exception
-            ' A failed directory query only shows the message. The scheduler setup below still
-            ' runs because it sits outside the Try.
+            ' A failed directory query only shows the message and ends the unbound load. The
+            ' scheduler setup below still runs because it sits outside the Try.
+            TreeList_Explorer.EndUnboundLoad()
             MsgBox(ex.Message)
 
         End Try
@@ -379,6 +380,7 @@ Partial Public Class frmMain
                 pingDelegate.Invoke(index, reply)           'call back
 
             End Try
+            myPing.Dispose()
 
 
         End Sub
@@ -500,8 +502,8 @@ Partial Public Class frmMain
                 ds.Filter = "(Name=" & EscapeLdapFilterValue(strSelectedObj) & ")"
                 ds.CacheResults = False
                 Dim dr As SearchResult = ds.FindOne
-                ' If nothing matches, dr is Nothing and this line throws. The empty Catch then
-                ' makes the menu item do nothing.
+                ' If nothing matches, dr is Nothing and this line throws. The Catch then shows
+                ' the error instead of opening anything.
                 Dim my_de As DirectoryEntry = dr.GetDirectoryEntry
                 ' Lower-cased so the comparisons below do not depend on how the schema cases the
                 ' class name.
@@ -516,8 +518,8 @@ Partial Public Class frmMain
                     MsgBox("Group")
                 End If
 
-            Catch
-
+            Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
         End If
 
@@ -587,28 +589,35 @@ Partial Public Class frmMain
             TreeList_Explorer.BeginUnboundLoad()
             Dim strOU As String = ""
 
-            ' Create an initial level search 
-            Dim researcher As New DirectorySearcher
-            ' The same one-level OU search as on load, rooted at the focused node's ADsPath.
-            researcher.SearchRoot = New DirectoryEntry(TreeList_Explorer.FocusedNode.Tag.ToString)
-            researcher.PageSize = "1000"
-            researcher.Filter = "(&(objectclass=organizationalUnit))"
-            researcher.SearchScope = SearchScope.OneLevel
+            Try
+                ' Create an initial level search 
+                Dim researcher As New DirectorySearcher
+                ' The same one-level OU search as on load, rooted at the focused node's ADsPath.
+                ' The domain root has no Tag, so like on load it searches from the empty path.
+                researcher.SearchRoot = New DirectoryEntry(If(TreeList_Explorer.FocusedNode.Tag, "").ToString)
+                researcher.PageSize = "1000"
+                researcher.Filter = "(&(objectclass=organizationalUnit))"
+                researcher.SearchScope = SearchScope.OneLevel
 
-            'Instantiate a new SearchResultCollection object and
-            'get the children of the root.
-            Dim SearchResults As SearchResultCollection = researcher.FindAll()
-            Dim SearchResult As SearchResult
+                'Instantiate a new SearchResultCollection object and
+                'get the children of the root.
+                Dim SearchResults As SearchResultCollection = researcher.FindAll()
+                Dim SearchResult As SearchResult
 
 
-            For Each SearchResult In SearchResults
-                If SearchResult.Properties.Contains("name") Then
-                    Dim iNode As TreeListNode = TreeList_Explorer.AppendNode(New Object() {SearchResult.Properties("name")(0)}, ParentTreeListNode, SearchResult.Path)
+                For Each SearchResult In SearchResults
+                    If SearchResult.Properties.Contains("name") Then
+                        Dim iNode As TreeListNode = TreeList_Explorer.AppendNode(New Object() {SearchResult.Properties("name")(0)}, ParentTreeListNode, SearchResult.Path)
 
-                    iNode.StateImageIndex = 6
+                        iNode.StateImageIndex = 6
 
-                End If
-            Next
+                    End If
+                Next
+            Catch ex As Exception
+                ' As on load, a failed query only shows the message; the load is still ended and
+                ' the node's image restored below.
+                MsgBox(ex.Message)
+            End Try
             TreeList_Explorer.EndUnboundLoad()
             ParentTreeListNode.StateImageIndex = 6
         End If

@@ -181,6 +181,8 @@ Module modGeneral
 
         ' Only the first entry returned is read, and maxPwdAge is taken from it.
         Dim oResults As SearchResult = s.FindOne
+        s.SearchRoot.Dispose()
+        s.Dispose()
 
         Dim maxAge As TimeSpan = TimeSpan.MinValue
 
@@ -190,7 +192,10 @@ Module modGeneral
             maxAge = TimeSpan.FromTicks(CLng(oResults.Properties("maxPwdAge").Item(0)))
         End If
 
-        ' Duration drops the sign, so the example above is returned as +42 days.
+        ' Duration drops the sign, so the example above is returned as +42 days. TimeSpan.MinValue,
+        ' kept when the attribute is absent and also read for a domain whose passwords never
+        ' expire, has no positive counterpart and is returned as TimeSpan.MaxValue: no maximum.
+        If maxAge = TimeSpan.MinValue Then Return TimeSpan.MaxValue
         Return maxAge.Duration
 
     End Function

@@ -61,6 +61,7 @@ Public Class ReportTests
                    RunReport(form, form.navitmUserO_PasswordLastSet)
                    Assert.Equal(6, Names(form).Length)
                    Assert.Equal((Now - Date.FromFileTime(130135158000000000)).Days, CInt(Cell(form, "jsmith", "DaysSinceLastChange")))
+                   Assert.Equal(0, CInt(Cell(form, "mjones", "DaysSinceLastChange")))
                    Assert.Equal(5, CInt(Cell(form, "tbrown", "BadPasswordCount")))
                    Assert.Equal(CStr(Date.FromFileTime(134417953200000000)), Cell(form, "tbrown", "BadPasswordTime"))
                End Sub)
@@ -126,6 +127,15 @@ Public Class ReportTests
                    Assert.Equal(2.0, points("Windows 10 Enterprise"))
                    Assert.Equal(1.0, points("Windows 7 Professional"))
                    Assert.True(form.tabChart.PageVisible)
+                   ' An OU without computers: the message, and the window usable again.
+                   strLastSelectedOU = "ldap://localhost/ou=Archive,dc=corp,dc=example"
+                   Dim shown As Boolean = False
+                   WhenOpen(Function(f) f.Text = "Operating System Report", Sub(f)
+                                                                                shown = True
+                                                                                f.Close()
+                                                                            End Sub)
+                   RunReport(form, form.navitmComputerO_OperatingSystem)
+                   Assert.True(shown)
                End Sub)
     End Sub
 
@@ -133,7 +143,14 @@ Public Class ReportTests
     Public Sub CheckOnlineStatusPingsEachComputer()
         Ui.Run(Sub()
                    Dim form = NewMainForm()
+                   ' The grid's window exists, as when shown, so replies come back to this thread.
+                   Dim grid As IntPtr = form.gcReports.Handle
+                   Dim captions As New List(Of String)
+                   Dim status = FindItem(form, "lblStatus")
+                   AddHandler status.TextChanged, Sub() captions.Add(status.Text)
                    RunReport(form, form.navitmPing, 60)
+                   ' One ping per row: four rows count down from three.
+                   Assert.Equal({"3 remaining...", "2 remaining...", "1 remaining...", "Ready."}, captions)
                    Assert.Equal({"GHOST-PC", "OLDLAP7", "SRV01", "localhost"}, Names(form))
                    Assert.Equal(IPStatus.Success.ToString, Cell(form, "localhost", "Status"))
                    Assert.Equal("127.0.0.1", Cell(form, "localhost", "IP"))
