@@ -490,14 +490,8 @@ Partial Public Class frmMain
                     Dim dateChanged As String = ""
 
                     If kr.Properties.Contains("msFVE-RecoveryPassword") Then info.RecoveryPassword = kr.Properties("msFVE-RecoveryPassword")(0)
-                    If kr.Properties.Contains("whenCreated") Then
-                        dateCreated = kr.Properties("whenCreated")(0)
-                        info.WhenCreated = CDate(dateCreated)
-                    End If
-                    If kr.Properties.Contains("whenChanged") Then
-                        dateChanged = kr.Properties("whenChanged")(0)
-                        info.WhenChanged = CDate(dateChanged)
-                    End If
+                    If kr.Properties.Contains("whenCreated") Then dateCreated = kr.Properties("whenCreated")(0)
+                    If kr.Properties.Contains("whenChanged") Then dateChanged = kr.Properties("whenChanged")(0)
                     If kr.Properties.Contains("distinguishedname") Then info.DistinguishedName = kr.Properties("distinguishedname")(0)
 
                     alACC.Add(New Record_Computers_Bitlocker(name, description, info.RecoveryPassword, dateCreated, dateChanged, info.DistinguishedName))
