@@ -204,12 +204,11 @@ Partial Public Class frmMain
                 Dim mi As String = ""
                 Dim lastname As String = ""
                 Dim description As String = ""
-                Dim passwordsetLastSet As String = ""
-                Dim daysSinceLastSet As Integer
-                Dim daysSinceLastSetI As Integer = 0
+                Dim passwordLastSet As String = ""
+                Dim daysSinceLastSet As Integer = 0
                 Dim userLevel As String = ""
 
-                Dim bf As DateTime
+                Dim badPasswordTime As DateTime
                 Dim badPasswordcount As Integer = 0
                 Dim dn As String = ""
 
@@ -237,21 +236,20 @@ Partial Public Class frmMain
                     ' pwdLastSet is a file time in 100-nanosecond ticks. FromFileTime converts it
                     ' to local time, and the result is stored as text. A value of 0 maps to the
                     ' file-time epoch, so the day count below becomes very large.
-                    passwordsetLastSet = DateTime.FromFileTime(allUsersSearchResult.Properties("pwdLastSet")(0))
+                    passwordLastSet = DateTime.FromFileTime(allUsersSearchResult.Properties("pwdLastSet")(0))
                 End If
 
                 'determine days since; without a readable last-set time the age stays 0
-                If passwordsetLastSet <> "" Then
-                    Dim tss As TimeSpan = Now.Subtract(CDate(passwordsetLastSet))
+                If passwordLastSet <> "" Then
+                    Dim tss As TimeSpan = Now.Subtract(CDate(passwordLastSet))
 
                     ' Days counts whole days and truncates the rest, so 2 days 23 hours gives 2.
                     daysSinceLastSet = tss.Days
-                    daysSinceLastSetI = daysSinceLastSet
                 End If
 
                 If allUsersSearchResult.Properties.Contains("badpasswordtime") Then
-                    ' bf keeps DateTime's minimum value when the attribute is absent.
-                    bf = DateTime.FromFileTime(allUsersSearchResult.Properties("badpasswordtime")(0))
+                    ' badPasswordTime keeps DateTime's minimum value when the attribute is absent.
+                    badPasswordTime = DateTime.FromFileTime(allUsersSearchResult.Properties("badpasswordtime")(0))
                 End If
 
                 If allUsersSearchResult.Properties.Contains("badPwdCount") Then
@@ -265,7 +263,7 @@ Partial Public Class frmMain
                 End If
 
                 ' The last-set time is passed as text and the age as whole days.
-                reports.Add(New Report_Users_PasswordLastSet(name, firstName, mi, lastname, description, passwordsetLastSet, daysSinceLastSetI, bf, badPasswordcount, userLevel, dn))
+                reports.Add(New Report_Users_PasswordLastSet(name, firstName, mi, lastname, description, passwordLastSet, daysSinceLastSet, badPasswordTime, badPasswordcount, userLevel, dn))
                 ReportUsersPasswordLastSetWorker.ReportProgress(cnt, reports.Clone())
             Next allUsersSearchResult
 
@@ -555,10 +553,10 @@ Partial Public Class frmMain
             Dim reports As New ArrayList
 
             For Each allUsersSearchResult In allUsersSearchResults
-                Dim passwordexpiration As Boolean = IsNoPasswordExpiration(allUsersSearchResult.Properties("userAccountControl")(0))
+                Dim noPasswordExpiration As Boolean = IsNoPasswordExpiration(allUsersSearchResult.Properties("userAccountControl")(0))
 
                 'if PasswordExpires=False then get user info
-                If passwordexpiration = True Then
+                If noPasswordExpiration = True Then
                     Dim name As String = ""
                     Dim firstName As String = ""
                     Dim mi As String = ""

@@ -79,7 +79,7 @@ Partial Public Class frmMain
                 Dim strMiddleInitial As String = ""
                 Dim strLastName As String = ""
                 Dim strDescription As String = ""
-                Dim strPwdLastSet As DateTime
+                Dim pwdExpirationTime As DateTime
                 Dim strDN As String = ""
                 Dim strOUPartitionName As String = ""
 
@@ -104,7 +104,7 @@ Partial Public Class frmMain
                     ' without pwdLastSet keep DateTime's default of 1 January 0001, and that date
                     ' also reaches the calendar. With no maximum age (TimeSpan.MaxValue) the sum would
                     ' pass the last date, so the password never expires: DateTime.MaxValue.
-                    strPwdLastSet = If(CDbl(strMaxPasswordAge) >= TimeSpan.MaxValue.TotalDays, DateTime.MaxValue, DateAdd("d", CDbl(strMaxPasswordAge), DateTime.FromFileTime(xRes.Properties("pwdLastSet")(0))))
+                    pwdExpirationTime = If(CDbl(strMaxPasswordAge) >= TimeSpan.MaxValue.TotalDays, DateTime.MaxValue, DateAdd("d", CDbl(strMaxPasswordAge), DateTime.FromFileTime(xRes.Properties("pwdLastSet")(0))))
                 End If
                 If xRes.Properties.Contains("distinguishedname") Then
                     strDN = xRes.Properties("distinguishedname")(0)
@@ -114,14 +114,14 @@ Partial Public Class frmMain
                 ' Accounts whose password never expires still get a row, but no calendar entry.
                 ' userAccountControl is read without a Contains check, so an entry lacking it
                 ' throws and the Catch ends the loop.
-                If IsNoPasswordExpiration(CInt(xRes.Properties("userAccountControl")(0))) = False AndAlso strPwdLastSet <> DateTime.MaxValue Then
+                If IsNoPasswordExpiration(CInt(xRes.Properties("userAccountControl")(0))) = False AndAlso pwdExpirationTime <> DateTime.MaxValue Then
                     ' Keyed by name: when two users share a name, only the first one reaches the
                     ' calendar.
                     If PwdExpirationDictionary.ContainsKey(xRes.Properties("name")(0)) = False Then
-                        PwdExpirationDictionary.Add(xRes.Properties("name")(0), strPwdLastSet)
+                        PwdExpirationDictionary.Add(xRes.Properties("name")(0), pwdExpirationTime)
                     End If
                 End If
-                myalData.Add(New Report_Users_PasswordExpirationTime(strName, strGivenName, strMiddleInitial, strLastName, strDescription, strPwdLastSet, strOUPartitionName, strDN))
+                myalData.Add(New Report_Users_PasswordExpirationTime(strName, strGivenName, strMiddleInitial, strLastName, strDescription, pwdExpirationTime, strOUPartitionName, strDN))
                 ' ProgressState is always 0; the payload is a copy of the list, sent after every
                 ' row, so the grid rebinds once per user and never reads the list being added to.
                 ReportUsersPasswordExpirationTimeWorker.ReportProgress(ProgressState, myalData.Clone())

@@ -257,7 +257,7 @@ Module modGeneral
     Public Function GetRootOU(ByVal strDistinguishedName As String) As String
         Dim ous As String() = Nothing
         Dim i As Integer
-        Dim myELement As String = ""
+        Dim strRootOU As String = ""
 
         If strDistinguishedName <> "" Then
             ous = strDistinguishedName.Split(","c)
@@ -268,13 +268,13 @@ Module modGeneral
                 ' The match is case-insensitive and looks at the first two characters only.
                 If LCase(Left$(ous(i), 2)) = LCase("OU") Then
                     ' Mid$ from position 4 skips the three characters "OU=".
-                    myELement = Mid$(ous(i), 4) 'Root OU Found!
+                    strRootOU = Mid$(ous(i), 4) 'Root OU Found!
                     Exit For
                 End If
             Next i
         End If
 
-        Return myELement
+        Return strRootOU
     End Function
 
 End Module
