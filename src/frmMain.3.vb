@@ -305,7 +305,6 @@ Partial Public Class frmMain
 
             Dim SearchResultColl As SearchResultCollection = directorySearcher.FindAll
             Dim alACC As New ArrayList
-            Dim temp_OScount As Integer = 0
             For Each sr As SearchResult In SearchResultColl
 
                 Dim name As String = ""

@@ -69,10 +69,8 @@ Partial Public Class frmMain
             'Execute the directory search
             GlobalUsersCollection = objSearch.FindAll
             myalData = New ArrayList
-            Dim strMaxPasswordAge As String = ""
-            ' Read once before the loop because the maximum age is the same for every user;
-            ' DateAdd converts the string back to a number.
-            strMaxPasswordAge = GetMaxPasswordAge().TotalDays.ToString
+            ' Read once before the loop because the maximum age is the same for every user.
+            Dim maxPasswordAgeDays As Double = GetMaxPasswordAge().TotalDays
             For Each xRes In GlobalUsersCollection
                 Dim strName As String = ""
                 Dim strGivenName As String = ""
@@ -104,7 +102,7 @@ Partial Public Class frmMain
                     ' without pwdLastSet keep DateTime's default of 1 January 0001, and that date
                     ' also reaches the calendar. With no maximum age (TimeSpan.MaxValue) the sum would
                     ' pass the last date, so the password never expires: DateTime.MaxValue.
-                    pwdExpirationTime = If(CDbl(strMaxPasswordAge) >= TimeSpan.MaxValue.TotalDays, DateTime.MaxValue, DateAdd("d", CDbl(strMaxPasswordAge), DateTime.FromFileTime(xRes.Properties("pwdLastSet")(0))))
+                    pwdExpirationTime = If(maxPasswordAgeDays >= TimeSpan.MaxValue.TotalDays, DateTime.MaxValue, DateAdd("d", maxPasswordAgeDays, DateTime.FromFileTime(xRes.Properties("pwdLastSet")(0))))
                 End If
                 If xRes.Properties.Contains("distinguishedname") Then
                     strDN = xRes.Properties("distinguishedname")(0)
@@ -412,31 +410,15 @@ Partial Public Class frmMain
             myalData = New ArrayList
             For Each xRes In GlobalGroupsCollection
                 Dim strName As String = ""
-                Dim strGivenName As String = ""
-                Dim strMiddleInitial As String = ""
-                Dim strLastName As String = ""
                 Dim strDescription As String = ""
-                Dim strScriptPath As String = ""
                 Dim strDN As String = ""
                 Dim strOUPartitionName As String = ""
 
                 If xRes.Properties.Contains("name") Then
                     strName = xRes.Properties("name")(0)
                 End If
-                If xRes.Properties.Contains("givenname") Then
-                    strGivenName = xRes.Properties("givenname")(0)
-                End If
-                If xRes.Properties.Contains("initials") Then
-                    strMiddleInitial = xRes.Properties("initials")(0)
-                End If
-                If xRes.Properties.Contains("sn") Then
-                    strLastName = xRes.Properties("sn")(0)
-                End If
                 If xRes.Properties.Contains("description") Then
                     strDescription = xRes.Properties("description")(0)
-                End If
-                If xRes.Properties.Contains("scriptpath") Then
-                    strScriptPath = xRes.Properties("scriptpath")(0)
                 End If
                 If xRes.Properties.Contains("distinguishedname") Then
                     strDN = xRes.Properties("distinguishedname")(0)

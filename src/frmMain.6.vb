@@ -34,8 +34,6 @@ Partial Public Class frmMain
 
 
     Private Sub frmMain_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
-        Dim CurDomain As AppDomain = AppDomain.CurrentDomain
-
         TreeList_Explorer.BeginUpdate()
         TreeList_Explorer.Columns.Add()
         TreeList_Explorer.Columns(0).Caption = "Domain Explorer"
@@ -53,8 +51,6 @@ Partial Public Class frmMain
             parentNode.StateImageIndex = 7
             myOUNode = parentNode
             With myOUNode
-                Dim strOU As String = ""
-
                 ' Create an initial level search 
                 Dim researcher As New DirectorySearcher
                 ' An empty path binds to the default domain of the current logon.
@@ -79,9 +75,6 @@ Partial Public Class frmMain
                         ' FocusedNodeChanged and the double-click search read it from there.
                         Dim iNode As TreeListNode = TreeList_Explorer.AppendNode(New Object() {SearchResult.Properties("name")(0)}, parentNode, SearchResult.Path)
                         iNode.StateImageIndex = 6
-                        Dim dirEntry As New DirectoryEntry(SearchResult.Path)
-                        If Not dirEntry Is Nothing Then
-                        End If
                     End If
                 Next
 
@@ -587,7 +580,6 @@ Partial Public Class frmMain
             ' Index 21 is shown while the query runs and is replaced by 6 afterwards.
             ParentTreeListNode.StateImageIndex = 21
             TreeList_Explorer.BeginUnboundLoad()
-            Dim strOU As String = ""
 
             Try
                 ' Create an initial level search 
