@@ -28,7 +28,7 @@ Partial Public Class frmMain
             End If
             ' A nonzero page size makes FindAll use paged searches, so results beyond the server's
             ' per-query limit are still returned.
-            directorySearcher.PageSize = "1000"
+            directorySearcher.PageSize = 1000
             directorySearcher.Filter = "(&(objectclass=computer))"
             ' Subtree scope includes computers in nested OUs below the selected one.
             directorySearcher.SearchScope = SearchScope.Subtree
@@ -182,7 +182,7 @@ Partial Public Class frmMain
             Else
                 directorySearcher.SearchRoot = New DirectoryEntry("")
             End If
-            directorySearcher.PageSize = "1000"
+            directorySearcher.PageSize = 1000
             directorySearcher.Filter = "(&(objectclass=computer))"
             directorySearcher.SearchScope = SearchScope.Subtree
 
@@ -299,7 +299,7 @@ Partial Public Class frmMain
             Else
                 directorySearcher.SearchRoot = New DirectoryEntry("")
             End If
-            directorySearcher.PageSize = "1000"
+            directorySearcher.PageSize = 1000
             directorySearcher.Filter = "(&(objectclass=computer))"
             directorySearcher.SearchScope = SearchScope.Subtree
 
@@ -397,7 +397,7 @@ Partial Public Class frmMain
             Else
                 directorySearcher.SearchRoot = New DirectoryEntry("")
             End If
-            directorySearcher.PageSize = "1000"
+            directorySearcher.PageSize = 1000
             directorySearcher.Filter = "(&(objectclass=computer))"
             directorySearcher.SearchScope = SearchScope.Subtree
 
@@ -463,7 +463,7 @@ Partial Public Class frmMain
             Else
                 directorySearcher.SearchRoot = New DirectoryEntry("")
             End If
-            directorySearcher.PageSize = "1000"
+            directorySearcher.PageSize = 1000
             directorySearcher.Filter = "(&(objectclass=computer))"
             directorySearcher.SearchScope = SearchScope.Subtree
 
@@ -479,7 +479,7 @@ Partial Public Class frmMain
                 ' The recovery passwords are stored in msFVE-RecoveryInformation objects directly
                 ' below the computer object.
                 Dim keySearcher As New DirectorySearcher(sr.GetDirectoryEntry())
-                keySearcher.PageSize = "1000"
+                keySearcher.PageSize = 1000
                 keySearcher.Filter = "(&(objectclass=msFVE-RecoveryInformation))"
                 keySearcher.SearchScope = SearchScope.OneLevel
 
@@ -538,7 +538,7 @@ Partial Public Class frmMain
             Else
                 directorySearcher.SearchRoot = New DirectoryEntry("")
             End If
-            directorySearcher.PageSize = "1000"
+            directorySearcher.PageSize = 1000
             ' objectcategory=person leaves out computer accounts, which also have
             ' objectclass=user; lockoutTime>=1 keeps only accounts whose lockoutTime is nonzero,
             ' since 0 means unlocked.

@@ -60,10 +60,9 @@ Partial Public Class frmMain
                 allUsersSearcher.SearchRoot = New DirectoryEntry("")
             End If
 
-            ' The string is converted to Integer implicitly. A nonzero page size turns on paged
-            ' search, so results beyond the server's per-query size limit are still returned, 1000
-            ' per page.
-            allUsersSearcher.PageSize = "1000"
+            ' A nonzero page size turns on paged search, so results beyond the server's per-query
+            ' size limit are still returned, 1000 per page.
+            allUsersSearcher.PageSize = 1000
             ' objectcategory=person drops computer accounts, which also carry objectclass user.
             ' Contacts are dropped because they lack objectclass user.
             allUsersSearcher.Filter = "(&(objectclass=user)(objectcategory=person))"
@@ -186,7 +185,7 @@ Partial Public Class frmMain
                 allUsersSearcher.SearchRoot = New DirectoryEntry("")
             End If
 
-            allUsersSearcher.PageSize = "1000"
+            allUsersSearcher.PageSize = 1000
             allUsersSearcher.Filter = "(&(objectclass=user)(objectcategory=person))"
             allUsersSearcher.SearchScope = SearchScope.Subtree
 
@@ -316,7 +315,7 @@ Partial Public Class frmMain
                 allUsersSearcher.SearchRoot = New DirectoryEntry("")
             End If
 
-            allUsersSearcher.PageSize = "1000"
+            allUsersSearcher.PageSize = 1000
             allUsersSearcher.Filter = "(&(objectclass=user)(objectcategory=person))"
             allUsersSearcher.SearchScope = SearchScope.Subtree
 
@@ -430,7 +429,7 @@ Partial Public Class frmMain
                 allUsersSearcher.SearchRoot = New DirectoryEntry("")
             End If
 
-            allUsersSearcher.PageSize = "1000"
+            allUsersSearcher.PageSize = 1000
             allUsersSearcher.Filter = "(&(objectclass=user)(objectcategory=person))"
             allUsersSearcher.SearchScope = SearchScope.Subtree
 
@@ -540,7 +539,7 @@ Partial Public Class frmMain
                 allUsersSearcher.SearchRoot = New DirectoryEntry("")
             End If
 
-            allUsersSearcher.PageSize = "1000"
+            allUsersSearcher.PageSize = 1000
             allUsersSearcher.Filter = "(&(objectclass=user)(objectcategory=person))"
             allUsersSearcher.SearchScope = SearchScope.Subtree
 

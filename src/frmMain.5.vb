@@ -59,8 +59,8 @@ Partial Public Class frmMain
                 objSearch.SearchRoot = New DirectoryEntry("")
             End If
             ' A nonzero page size makes the search paged, so results past the server's per-query
-            ' limit are still returned. The string is converted to an Integer.
-            objSearch.PageSize = "1000"
+            ' limit are still returned.
+            objSearch.PageSize = 1000
             ' objectcategory=person leaves out computer accounts, which also carry
             ' objectclass=user.
             objSearch.Filter = "(&(objectclass=user)(objectcategory=person))"
@@ -190,7 +190,7 @@ Partial Public Class frmMain
             Else
                 objSearch.SearchRoot = New DirectoryEntry("")
             End If
-            objSearch.PageSize = "1000"
+            objSearch.PageSize = 1000
             objSearch.Filter = "(&(objectclass=user)(objectcategory=person))"
             objSearch.SearchScope = SearchScope.Subtree
             'Execute the directory search
@@ -285,7 +285,7 @@ Partial Public Class frmMain
             Else
                 objSearch.SearchRoot = New DirectoryEntry("")
             End If
-            objSearch.PageSize = "1000"
+            objSearch.PageSize = 1000
             objSearch.Filter = "(&(objectclass=user)(objectcategory=person))"
             objSearch.SearchScope = SearchScope.Subtree
             'Execute the directory search
@@ -399,7 +399,7 @@ Partial Public Class frmMain
             Else
                 objSearch.SearchRoot = New DirectoryEntry("")
             End If
-            objSearch.PageSize = "1000"
+            objSearch.PageSize = 1000
             ' (!member=*) matches groups with no member values. Users who belong to a group only
             ' as their primary group are not listed in member, so such a group is reported as
             ' empty.
@@ -477,7 +477,7 @@ Partial Public Class frmMain
             Else
                 objSearch.SearchRoot = New DirectoryEntry("")
             End If
-            objSearch.PageSize = "1000"
+            objSearch.PageSize = 1000
             objSearch.Filter = strCustomFilter
             objSearch.SearchScope = SearchScope.Subtree
             'Execute the directory search

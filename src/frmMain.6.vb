@@ -56,9 +56,8 @@ Partial Public Class frmMain
                 ' An empty path binds to the default domain of the current logon.
                 researcher.SearchRoot = New DirectoryEntry("")
                 ' Setting a page size makes the search paged, so all OUs are returned even past
-                ' the server's per-query limit. The string converts implicitly to the Integer
-                ' property.
-                researcher.PageSize = "1000"
+                ' the server's per-query limit.
+                researcher.PageSize = 1000
                 researcher.Filter = "(&(objectclass=organizationalUnit))"
                 ' OneLevel loads only the top OUs; deeper levels are fetched on double-click.
                 researcher.SearchScope = SearchScope.OneLevel
@@ -587,7 +586,7 @@ Partial Public Class frmMain
                 ' The same one-level OU search as on load, rooted at the focused node's ADsPath.
                 ' The domain root has no Tag, so like on load it searches from the empty path.
                 researcher.SearchRoot = New DirectoryEntry(If(TreeList_Explorer.FocusedNode.Tag, "").ToString)
-                researcher.PageSize = "1000"
+                researcher.PageSize = 1000
                 researcher.Filter = "(&(objectclass=organizationalUnit))"
                 researcher.SearchScope = SearchScope.OneLevel
 

@@ -175,7 +175,7 @@ Module modGeneral
         ' An empty path binds to the root object of the caller's current domain, using the
         ' caller's credentials.
         s.SearchRoot = New DirectoryEntry("")
-        s.PageSize = "1000"
+        s.PageSize = 1000
         s.Filter = "(&(objectclass=*))"
         s.SearchScope = SearchScope.Subtree
 
