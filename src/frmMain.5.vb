@@ -331,7 +331,7 @@ Partial Public Class frmMain
                 x_DirectorySearch_PrimaryGroup = New DirectorySearcher(x_DirectoryEntry_PrimaryGroup)
                 ' The value is escaped because parentheses or an asterisk would otherwise change
                 ' the filter; "Smith (Temp)" is searched as "Smith \28Temp\29".
-                x_DirectorySearch_PrimaryGroup.Filter = "(distinguishedName=" + EscapeLdapValue(strDN) + ")"
+                x_DirectorySearch_PrimaryGroup.Filter = "(distinguishedName=" + EscapeLdapFilterValue(strDN) + ")"
                 x_DirectorySearch_PrimaryGroup.CacheResults = False
                 ' FindOne returns Nothing when nothing matches; the next line then throws and the
                 ' Catch ends the whole report.
@@ -348,14 +348,6 @@ Partial Public Class frmMain
             MsgBox(ex.Message)
         End Try
     End Sub
-
-    Private Function EscapeLdapValue(ByVal value As String) As String
-        ' Nothing yields an empty value, so the filter becomes "(distinguishedName=)".
-        If value Is Nothing Then Return ""
-        ' Backslash is escaped first so the backslashes added by the later replacements are not
-        ' escaped again; "a*" becomes "a\2a", whereas escaping backslash last would give "a\5c2a".
-        Return value.Replace("\", "\5c").Replace("*", "\2a").Replace("(", "\28").Replace(")", "\29").Replace(Chr(0), "\00")
-    End Function
 
     Private Sub ReportUsersPrimaryGroupWorker_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles ReportUsersPrimaryGroupWorker.ProgressChanged
         gcReports.DataSource = e.UserState

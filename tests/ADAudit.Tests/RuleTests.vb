@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>The rules the reports rest on.</summary>
 Public Class RuleTests
     <Theory>
@@ -34,15 +32,10 @@ Public Class RuleTests
 
     <Fact>
     Public Sub LdapEscapingNeutralisesFilterCharacters()
-        Dim escapeLdapValue = GetType(frmMain).GetMethod("EscapeLdapValue", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Dim form = DirectCast(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmMain)), frmMain)
-        For Each escape As Func(Of String, String) In {Function(v) frmMain.EscapeLdapFilterValue(v), Function(v) CStr(escapeLdapValue.Invoke(form, New Object() {v}))}
-            Assert.Equal("a\2a\28b\29\5c", escape("a*(b)\"))
-            Assert.Equal("Smith \28Temp\29", escape("Smith (Temp)"))
-            Assert.Equal("x\00y", escape("x" & ChrW(0) & "y"))
-            Assert.Equal("Jörg", escape("Jörg"))
-            Assert.Equal("", escape(""))
-        Next
-        Assert.Equal("", escapeLdapValue.Invoke(form, New Object() {Nothing}))
+        Assert.Equal("a\2a\28b\29\5c", frmMain.EscapeLdapFilterValue("a*(b)\"))
+        Assert.Equal("Smith \28Temp\29", frmMain.EscapeLdapFilterValue("Smith (Temp)"))
+        Assert.Equal("x\00y", frmMain.EscapeLdapFilterValue("x" & ChrW(0) & "y"))
+        Assert.Equal("Jörg", frmMain.EscapeLdapFilterValue("Jörg"))
+        Assert.Equal("", frmMain.EscapeLdapFilterValue(""))
     End Sub
 End Class
