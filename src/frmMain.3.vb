@@ -18,7 +18,7 @@ Partial Public Class frmMain
     'Backgroundworker ReportComputersPingWorker
     Private Sub ReportComputersPingWorker_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles ReportComputersPingWorker.DoWork
         Try
-            Dim g_int_value As Integer = 0
+            Dim ProgressState As Integer = 0
 
             Dim directorySearcher As New DirectorySearcher()
             If strLastSelectedOU <> "" Then
@@ -65,7 +65,7 @@ Partial Public Class frmMain
                 ' A copy of the growing list goes out on every row, so each rebind shows every
                 ' computer found so far while the worker adds only to its own list. The progress
                 ' value stays 0 and is not used.
-                ReportComputersPingWorker.ReportProgress(g_int_value, alACC.Clone())
+                ReportComputersPingWorker.ReportProgress(ProgressState, alACC.Clone())
             Next
         Catch myexception As Exception
             MsgBox(myexception.Message)
@@ -174,7 +174,7 @@ Partial Public Class frmMain
     'Backgroundworker ReportComputersOUWorker
     Private Sub ReportComputersOUWorker_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles ReportComputersOUWorker.DoWork
         Try
-            Dim g_int_value As Integer = 0
+            Dim ProgressState As Integer = 0
 
             Dim directorySearcher As New DirectorySearcher()
             If strLastSelectedOU <> "" Then
@@ -224,7 +224,7 @@ Partial Public Class frmMain
                 End If
 
                 alACC.Add(New Report_Computers_OS(name, description, OS, OSVersion, CDate(dateCreated), CDate(dateChanged), rootOU, distinguishedname))
-                ReportComputersOUWorker.ReportProgress(g_int_value, alACC.Clone())
+                ReportComputersOUWorker.ReportProgress(ProgressState, alACC.Clone())
             Next
 
         Catch myexception As Exception
@@ -291,7 +291,7 @@ Partial Public Class frmMain
     'Backgroundworker ReportComputersCreatedWorker
     Private Sub ReportComputersCreatedWorker_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles ReportComputersCreatedWorker.DoWork
         Try
-            Dim g_int_value As Integer = 0
+            Dim ProgressState As Integer = 0
 
             Dim directorySearcher As New DirectorySearcher()
             If strLastSelectedOU <> "" Then
@@ -335,7 +335,7 @@ Partial Public Class frmMain
                 End If
 
                 alACC.Add(New Report_Computers_Created(name, description, OS, OSVersion, dateCreated, dateChanged, rootOU, distinguishedname))
-                ReportComputersCreatedWorker.ReportProgress(g_int_value, alACC.Clone())
+                ReportComputersCreatedWorker.ReportProgress(ProgressState, alACC.Clone())
             Next
         Catch myexception As Exception
             MsgBox(myexception.Message)
@@ -389,7 +389,7 @@ Partial Public Class frmMain
     'Backgroundworker ReportComputersDisabledWorker
     Private Sub ReportComputersDisabledWorker_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles ReportComputersDisabledWorker.DoWork
         Try
-            Dim g_int_value As Integer = 0
+            Dim ProgressState As Integer = 0
 
             Dim directorySearcher As New DirectorySearcher()
             If strLastSelectedOU <> "" Then
@@ -419,7 +419,7 @@ Partial Public Class frmMain
                     End If
 
                     alACC.Add(New Report_Computers(name, description, rootOU, distinguishedname))
-                    ReportComputersDisabledWorker.ReportProgress(g_int_value, alACC.Clone())
+                    ReportComputersDisabledWorker.ReportProgress(ProgressState, alACC.Clone())
                 End If
             Next
         Catch myexception As Exception
@@ -455,7 +455,7 @@ Partial Public Class frmMain
     'Backgroundworker ReportComputersBitlockerWorker
     Private Sub ReportComputersBitlockerWorker_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles ReportComputersBitlockerWorker.DoWork
         Try
-            Dim g_int_value As Integer = 0
+            Dim ProgressState As Integer = 0
 
             Dim directorySearcher As New DirectorySearcher()
             If strLastSelectedOU <> "" Then
@@ -494,7 +494,7 @@ Partial Public Class frmMain
                     If kr.Properties.Contains("distinguishedname") Then info.DistinguishedName = kr.Properties("distinguishedname")(0)
 
                     alACC.Add(New Record_Computers_Bitlocker(name, description, info.RecoveryPassword, dateCreated, dateChanged, info.DistinguishedName))
-                    ReportComputersBitlockerWorker.ReportProgress(g_int_value, alACC.Clone())
+                    ReportComputersBitlockerWorker.ReportProgress(ProgressState, alACC.Clone())
                 Next
             Next
         Catch myexception As Exception
@@ -530,7 +530,7 @@ Partial Public Class frmMain
     'Backgroundworker ReportUsersLockedWorker
     Private Sub ReportUsersLockedWorker_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles ReportUsersLockedWorker.DoWork
         Try
-            Dim g_int_value As Integer = 0
+            Dim ProgressState As Integer = 0
 
             Dim directorySearcher As New DirectorySearcher()
             If strLastSelectedOU <> "" Then
@@ -570,7 +570,7 @@ Partial Public Class frmMain
                 ' The grid gets the whole list again after every user found, the same as in the
                 ' computer reports.
                 alACC.Add(New Report_Users(name, fname, mname, lname, description, rootOU, distinguishedname))
-                ReportUsersLockedWorker.ReportProgress(g_int_value, alACC.Clone())
+                ReportUsersLockedWorker.ReportProgress(ProgressState, alACC.Clone())
             Next
         Catch myexception As Exception
             MsgBox(myexception.Message)
