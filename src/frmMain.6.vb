@@ -470,15 +470,15 @@ Partial Public Class frmMain
 
     Private Sub SchedulerControl1_PopupMenuShowing(sender As Object, e As DevExpress.XtraScheduler.PopupMenuShowingEventArgs) Handles SchedulerControl1.PopupMenuShowing
         ' Only this one menu is rewritten: its items are replaced by a single View Properties
-        ' entry wired to MyClickHandler.
+        ' entry wired to ViewPropertiesClickHandler.
         If e.Menu.Id = CType(20, SchedulerMenuItemId) Then
 
-            DirectCast(e.Menu, DevExpress.Utils.Menu.DXSubMenuItem).Items.Clear()
+            e.Menu.Items.Clear()
 
-            DirectCast(e.Menu, DevExpress.Utils.Menu.DXSubMenuItem).Items.Add(New SchedulerMenuItem("View Properties", New EventHandler(AddressOf MyClickHandler)))
+            e.Menu.Items.Add(New SchedulerMenuItem("View Properties", New EventHandler(AddressOf ViewPropertiesClickHandler)))
         End If
     End Sub
-    Public Sub MyClickHandler(ByVal sender As Object, ByVal e As EventArgs)
+    Public Sub ViewPropertiesClickHandler(ByVal sender As Object, ByVal e As EventArgs)
         ' strSelectedObj holds the subject of the last singly selected appointment. Empty means
         ' nothing has been picked yet.
         If strSelectedObj <> "" Then

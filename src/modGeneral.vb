@@ -206,7 +206,7 @@ Module modGeneral
     Public Function IsAccountActive( _
     ByVal userAccountControl As Integer) As Boolean
         Dim userAccountControlFlags As Integer = _
-            Convert.ToInt32(ADAccountOptions.UF_ACCOUNTDISABLE)
+            ADAccountOptions.UF_ACCOUNTDISABLE
         Dim result As Integer = userAccountControl And _
                                 userAccountControlFlags
         ' Only one bit is masked, so result is either 0 or 2. No other bit in userAccountControl
@@ -224,7 +224,7 @@ Module modGeneral
     Public Function IsPasswordNotRequired( _
     ByVal userAccountControl As Integer) As Boolean
         Dim userAccountControlFlags As Integer = _
-            Convert.ToInt32(ADAccountOptions.UF_PASSWD_NOTREQD)
+            ADAccountOptions.UF_PASSWD_NOTREQD
         Dim result As Integer = userAccountControl And _
                                 userAccountControlFlags
         If (result > 0) Then
@@ -240,7 +240,7 @@ Module modGeneral
     Public Function IsNoPasswordExpiration( _
     ByVal userAccountControl As Integer) As Boolean
         Dim userAccountControlFlags As Integer = _
-            Convert.ToInt32(ADAccountOptions.UF_DONT_EXPIRE_PASSWD)
+            ADAccountOptions.UF_DONT_EXPIRE_PASSWD
         Dim result As Integer = userAccountControl And _
                                 userAccountControlFlags
         If (result > 0) Then
