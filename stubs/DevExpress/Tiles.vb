@@ -13,7 +13,7 @@ Namespace DevExpress.XtraEditors
 
         Friend Const TileSize As Integer = 120, Gap As Integer = 8, Indent As Integer = 12
 
-        Public ReadOnly Property Groups As New TileGroupCollection(Me)
+        Public ReadOnly Property Groups As New TileCollection(Of TileGroup)(AddressOf GroupAdded)
         Public ReadOnly Property LookAndFeel As New TileLookAndFeel()
         Public Property MaxId As Integer
         Private ReadOnly labelFont As New Font(SystemFonts.DefaultFont.FontFamily, 10)
@@ -21,6 +21,11 @@ Namespace DevExpress.XtraEditors
         Public Sub New()
             AutoScroll = True
             BackColor = Color.White
+        End Sub
+
+        Private Sub GroupAdded(group As TileGroup)
+            group.Control = Me
+            RefreshTiles()
         End Sub
 
         Protected Overrides Sub OnHandleCreated(e As EventArgs)
@@ -68,19 +73,19 @@ Namespace DevExpress.XtraEditors
         Public Property SkinName As String
     End Class
 
-    Public Class TileGroupCollection
-        Inherits Collection(Of TileGroup)
+    ''' <summary>A control's groups, a group's items or an item's elements: each one added is handed to the owner.</summary>
+    Public Class TileCollection(Of T)
+        Inherits Collection(Of T)
 
-        Private ReadOnly owner As TileControl
+        Private ReadOnly added As Action(Of T)
 
-        Friend Sub New(owner As TileControl)
-            Me.owner = owner
+        Friend Sub New(added As Action(Of T))
+            Me.added = added
         End Sub
 
-        Protected Overrides Sub InsertItem(index As Integer, item As TileGroup)
+        Protected Overrides Sub InsertItem(index As Integer, item As T)
             MyBase.InsertItem(index, item)
-            item.Control = owner
-            owner.RefreshTiles()
+            added(item)
         End Sub
     End Class
 
@@ -90,7 +95,7 @@ Namespace DevExpress.XtraEditors
         Private _text As String
         Friend Control As TileControl
 
-        Public ReadOnly Property Items As New TileItemCollection(Me)
+        Public ReadOnly Property Items As New TileCollection(Of TileItem)(AddressOf ItemAdded)
         Public Property Name As String
 
         Public Property Text As String
@@ -106,21 +111,10 @@ Namespace DevExpress.XtraEditors
         Friend Sub Changed()
             If Control IsNot Nothing Then Control.RefreshTiles()
         End Sub
-    End Class
 
-    Public Class TileItemCollection
-        Inherits Collection(Of TileItem)
-
-        Private ReadOnly owner As TileGroup
-
-        Friend Sub New(owner As TileGroup)
-            Me.owner = owner
-        End Sub
-
-        Protected Overrides Sub InsertItem(index As Integer, item As TileItem)
-            MyBase.InsertItem(index, item)
-            item.Group = owner
-            owner.Changed()
+        Private Sub ItemAdded(item As TileItem)
+            item.Group = Me
+            Changed()
         End Sub
     End Class
 
@@ -130,7 +124,7 @@ Namespace DevExpress.XtraEditors
         Private _isLarge As Boolean
         Friend Group As TileGroup
 
-        Public ReadOnly Property Elements As New TileItemElementCollection(Me)
+        Public ReadOnly Property Elements As New TileCollection(Of TileItemElement)(AddressOf ElementAdded)
         Public Property Name As String
 
         Public Property IsLarge As Boolean
@@ -146,21 +140,10 @@ Namespace DevExpress.XtraEditors
         Friend Sub Changed()
             If Group IsNot Nothing Then Group.Changed()
         End Sub
-    End Class
 
-    Public Class TileItemElementCollection
-        Inherits Collection(Of TileItemElement)
-
-        Private ReadOnly owner As TileItem
-
-        Friend Sub New(owner As TileItem)
-            Me.owner = owner
-        End Sub
-
-        Protected Overrides Sub InsertItem(index As Integer, item As TileItemElement)
-            MyBase.InsertItem(index, item)
-            item.Item = owner
-            owner.Changed()
+        Private Sub ElementAdded(element As TileItemElement)
+            element.Item = Me
+            Changed()
         End Sub
     End Class
 
