@@ -16,9 +16,11 @@ trap cleanup EXIT
 dotnet build "$top/src/ADAudit.vbproj" -nologo -v q || exit 1
 bash "$top/stubs/ad/start.sh" "$run/ad" || exit 1
 if [ -z "${DISPLAY:-}" ]; then
-    Xvfb -displayfd 3 -screen 0 1280x1024x24 -nolisten tcp 3>"$run/display" 2>/dev/null &
+    Xvfb -displayfd 3 -screen 0 1280x1024x24 -nolisten tcp 3>"$run/display" 2>"$run/xvfb.log" &
     xvfb_pid=$!
-    for _ in $(seq 50); do [ -s "$run/display" ] && break; sleep 0.1; done
+    # Xvfb writes its display number once it is ready; a cold first start can take a while.
+    for _ in $(seq 600); do [ -s "$run/display" ] || ! kill -0 "$xvfb_pid" 2>/dev/null && break; sleep 0.1; done
+    [ -s "$run/display" ] || { echo "Xvfb did not start:" >&2; cat "$run/xvfb.log" >&2; exit 1; }
     export DISPLAY=":$(cat "$run/display")"
 fi
 PATH="$top/stubs:$PATH" mono "$top/src/bin/Debug/net48/ADAudit.exe"

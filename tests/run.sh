@@ -16,14 +16,24 @@ dotnet build "$top/tests/ADAudit.Tests/ADAudit.Tests.vbproj" -nologo -v q || exi
 runner=$(ls "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe) || exit 1
 
 bash "$top/stubs/ad/start.sh" "$run/ad" || exit 1
-Xvfb -displayfd 3 -screen 0 1280x1024x24 -nolisten tcp 3>"$run/display" 2>"$run/xvfb.log" &
-xvfb_pid=$!
-for _ in $(seq 50); do [ -s "$run/display" ] && break; sleep 0.1; done
-export DISPLAY=":$(cat "$run/display")"
+# Xvfb writes its display number once it is ready (a cold first start can take a while);
+# a display that does not answer gets one more Xvfb.
+start_xvfb() {
+    : >"$run/display"
+    Xvfb -displayfd 3 -screen 0 1280x1024x24 -nolisten tcp 3>"$run/display" 2>>"$run/xvfb.log" &
+    xvfb_pid=$!
+    for _ in $(seq 600); do [ -s "$run/display" ] || ! kill -0 "$xvfb_pid" 2>/dev/null && break; sleep 0.1; done
+    export DISPLAY=":$(cat "$run/display")"
+    xdpyinfo >/dev/null 2>&1 && return 0
+    kill "$xvfb_pid" 2>/dev/null; wait "$xvfb_pid" 2>/dev/null; xvfb_pid=""
+    return 1
+}
+start_xvfb || start_xvfb || { echo "Xvfb did not start:" >&2; cat "$run/xvfb.log" >&2; exit 1; }
 export PATH="$top/stubs:$PATH" XDG_OPEN_LOG="$run/xdg-open.log" ADAUDIT_RUN_DIR="$run"
 
 mono "$runner" "$top/tests/ADAudit.Tests/bin/Debug/net48/ADAudit.Tests.dll" -noappdomain -parallel none -nocolor | tee "$run/results.txt"
 status=${PIPESTATUS[0]}
+grep -q "Total: " "$run/results.txt" || { echo "The runner stopped early; Xvfb's log:" >&2; cat "$run/xvfb.log" >&2; }
 # The plain closing line: N passed, N failed.
 awk -F'[:,]' '/Total: [0-9]+, Errors/ { t=$2; e=$4; f=$6; s=$8 } END { if (t != "") printf "%d passed, %d failed, %d skipped\n", t-e-f-s, e+f, s }' "$run/results.txt"
 exit "$status"
