@@ -207,7 +207,7 @@ Partial Public Class frmMain
                 Dim daysSinceLastSet As Integer = 0
                 Dim userLevel As String = ""
 
-                Dim badPasswordTime As DateTime
+                Dim badPasswordTime As DateTime = DateTime.MinValue
                 Dim badPasswordcount As Integer = 0
                 Dim dn As String = ""
 

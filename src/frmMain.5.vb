@@ -77,7 +77,7 @@ Partial Public Class frmMain
                 Dim strMiddleInitial As String = ""
                 Dim strLastName As String = ""
                 Dim strDescription As String = ""
-                Dim pwdExpirationTime As DateTime
+                Dim pwdExpirationTime As DateTime = DateTime.MinValue
                 Dim strDN As String = ""
                 Dim strOUPartitionName As String = ""
 

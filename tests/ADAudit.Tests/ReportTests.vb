@@ -64,6 +64,8 @@ Public Class ReportTests
                    Assert.Equal(0, CInt(Cell(form, "mjones", "DaysSinceLastChange")))
                    Assert.Equal(5, CInt(Cell(form, "tbrown", "BadPasswordCount")))
                    Assert.Equal(CStr(Date.FromFileTime(134417953200000000)), Cell(form, "tbrown", "BadPasswordTime"))
+                   ' mjones, found after jsmith, has no badPasswordTime: not jsmith's.
+                   Assert.Equal(CStr(DateTime.MinValue), Cell(form, "mjones", "BadPasswordTime"))
                End Sub)
     End Sub
 
@@ -86,6 +88,8 @@ Public Class ReportTests
                    Assert.Equal(6, Names(form).Length)
                    Dim expected As Date = Date.FromFileTime(130135158000000000).AddDays(42)
                    Assert.Equal(CStr(expected), Cell(form, "jsmith", "PasswordExpiration"))
+                   ' mjones, found after jsmith, has no pwdLastSet: not jsmith's date.
+                   Assert.Equal(CStr(DateTime.MinValue), Cell(form, "mjones", "PasswordExpiration"))
                    ' One appointment per user whose password expires: none for adavis (66048).
                    Dim subjects = form.SchedulerStorage1.Appointments.Cast(Of DevExpress.XtraScheduler.Appointment).Select(Function(a) a.Subject).OrderBy(Function(s) s).ToArray()
                    Assert.Equal({"bwilson", "jsmith", "mjones", "rgreen", "tbrown"}, subjects)
